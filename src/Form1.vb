@@ -46,7 +46,7 @@ Public Class Form1
     Dim gwspX As Double = 1
     Dim gwspZ As Double = 1
     ''' <summary>
-    ''' File name -&gt; loaded Graph. Each file is read once per session.
+    ''' File name -&gt; loaded Graph. Each file is read once per export.
     ''' </summary>
     Public loadedGraphPaths As New Hashtable
     Public currentGraphPath As String
@@ -572,6 +572,7 @@ Public Class Form1
     End Function
     Private Sub expBtn_Click(sender As Object, e As EventArgs) Handles expBtn.Click
         genRecorderXML(proj.img1DirPath, proj.name & ".xml")
+        loadedGraphPaths.Remove(proj.name & ".xml")
     End Sub
 
     ''' <summary>
@@ -872,8 +873,7 @@ Public Class Form1
     End Sub
 
     Private Sub loadGraphPath(ByVal fileName As String)
-        ' A cached graph is never reloaded, so re-exporting during a session does not change the
-        ' routes shown.
+        ' A graph is read once per export: expBtn_Click drops the cached one when it writes the file.
         If loadedGraphPaths.ContainsKey(fileName) = False Then
             Dim g As New Graph
             g = g.Load(proj.img1DirPath & "\" & fileName)

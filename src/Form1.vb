@@ -157,7 +157,8 @@ Public Class Form1
         Return trCoords
     End Function
     ''' <summary>
-    ''' The X axis inverts translateCoords: pixel X = img2PX + (gX - img2GX) / gwspX.
+    ''' Inverts translateCoords: pixel X = img2PX + (gX - img2GX) / gwspX, and, as image Y is
+    ''' flipped to game Z, pixel Y = img2PY - (gZ - img2GZ) / gwspZ.
     ''' </summary>
     Public Function revTranslateCoords(ByVal gX As Long, ByVal gZ As Long) As Point
         Dim img1PXY As New Point(proj.img1PX, proj.img1PY)
@@ -173,7 +174,7 @@ Public Class Form1
         Dim arz As Double = rz / gwspZ
         Dim revPB As New Point
         revPB.X = proj.img2PX + arx
-        revPB.Y = proj.img2PY + arz
+        revPB.Y = proj.img2PY - arz
         Return revPB
 
     End Function

@@ -257,9 +257,12 @@ Public Class Form1
                 If pointEntry Is Nothing Then 'mamy pusto
                     Dim gameZY As New Point
                     gameZY = translateCoords(mouseXY.X, mouseXY.Y)
-                    ' The name is count+1. Hashtable.Add throws if that name already exists, for
-                    ' example after deleting a point other than the last.
+                    ' The name is the first free number from count+1 on, as a deleted point other
+                    ' than the last leaves count+1 taken.
                     Dim c As Long = points.Count + 1
+                    While points.ContainsKey("PLACE" & c)
+                        c += 1
+                    End While
                     Dim pe As New pointEntry With {.name = "PLACE" & c, .gameX = gameZY.X, .gameY = 0, .gameZ = gameZY.Y, .pbX = e.X, .pbY = e.Y}
                     points.Add(pe.name, pe)
                     lb1.Items.Add(pe.name)
@@ -603,7 +606,7 @@ Public Class Form1
         Dim result As Integer = OpenFileDialog1.ShowDialog
         If result <> DialogResult.OK Then Exit Sub 'cancel
         Dim imgPath As String = OpenFileDialog1.FileName
-        Dim pathArr() As String = imgPath.Split("\")
+        Dim pathArr() As String = imgPath.Split("\"c, Path.DirectorySeparatorChar)
         Dim imgFile As String = pathArr(pathArr.Count - 1)
         Dim elements() As String = imgFile.Split("_")
         If elements.Count <> 6 Then MsgBox("Niepopprawna nazwa pliku. Format: {nazwa}_{GX}_{GY}_{GZ}_{PX}_{PY}.bmp") : Exit Sub
@@ -637,7 +640,7 @@ Public Class Form1
         Dim result As Integer = OpenFileDialog1.ShowDialog
         If result <> DialogResult.OK Then Exit Sub 'cancel
         Dim imgPath As String = OpenFileDialog1.FileName
-        Dim pathArr() As String = imgPath.Split("\")
+        Dim pathArr() As String = imgPath.Split("\"c, Path.DirectorySeparatorChar)
         Dim imgFile As String = pathArr(pathArr.Count - 1)
         Dim elements() As String = imgFile.Split("_")
         If elements.Count <> 6 Then MsgBox("Niepopprawna nazwa pliku. Format: {nazwa}_{X}_{Y}_{Z}.bmp") : Exit Sub

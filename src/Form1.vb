@@ -670,8 +670,7 @@ Public Class Form1
         If proj.img1File = "" Or proj.img2File = "" Then abort = True
         If abort = True Then MsgBox("Coś jest nie tak, popraw :(") : Exit Sub
         ' Image 2 is the displayed map and the anchor for every coordinate mapping.
-        pb.ImageLocation = proj.img2FilePath
-        pb.LoadAsync()
+        pb.LoadAsync(proj.img2FilePath)
 
         mode = 0
         Button1.Text = "PUNKTY"

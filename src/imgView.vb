@@ -1,5 +1,5 @@
 ''' <summary>
-''' Preview of a calibration shot at full size; Form1's [^^] buttons load it into PictureBox1.
+''' Preview of a whole calibration shot, scaled to the window; Form1's [^^] buttons load it into PictureBox1.
 ''' </summary>
 Public Class imgView
 

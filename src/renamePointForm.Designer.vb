@@ -43,6 +43,7 @@ Partial Class renamePointForm
         Me.renamePointtb1.Location = New System.Drawing.Point(90, 12)
         Me.renamePointtb1.Name = "renamePointtb1"
         Me.renamePointtb1.ReadOnly = True
+        Me.renamePointtb1.TabStop = False
         Me.renamePointtb1.Size = New System.Drawing.Size(125, 20)
         Me.renamePointtb1.TabIndex = 1
         '

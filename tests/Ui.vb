@@ -1,4 +1,3 @@
-Imports Xunit
 Imports pathMapper.My
 
 ' The forms share one X display and My.Forms' default instances: one test at a time.

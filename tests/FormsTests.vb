@@ -10,10 +10,8 @@ Public Class FormsTests
         Click(f, 110, 190)
         Click(f, 140, 150)
         Click(f, 170, 150)
-        Click(f, 110, 190)
-        Run(f, "Button1_Click")
-        Click(f, 140, 150)
-        Click(f, 170, 150)
+        Link(f, 110, 190, 140, 150)
+        Link(f, 140, 150, 170, 150)
         f.lb1.SetSelected(f.lb1.Items.IndexOf("PLACE2"), True)
         MyProject.Forms.renamePointForm.renamePointtb2.Text = "brama"
         Run(f, "ZmieńNazwęToolStripMenuItem_Click")

@@ -10,9 +10,7 @@ Public Class MapTests
         Dim f = MapReady()
         Click(f, 110, 190)
         Click(f, 140, 150)
-        Click(f, 110, 190)
-        Run(f, "Button1_Click")
-        Click(f, 140, 150)
+        Link(f, 110, 190, 140, 150)
         Return f
     End Function
 
@@ -118,7 +116,6 @@ Public Class MapTests
     Public Sub LoadRebuildsWhatWasSaved()
         Dim f = TwoLinkedPoints()
         Run(f, "saveBtn_Click")
-        Run(f, "Button1_Click")
         Click(f, 300, 300)
         Run(f, "loadBtn_Click")
         Assert.Equal({"PLACE1", "PLACE2"}, Items(f.lb1))
@@ -142,7 +139,6 @@ Public Class MapTests
     <Fact>
     Public Sub ValidateReportsLonePointsAndLoops()
         Dim f = TwoLinkedPoints()
-        Run(f, "Button1_Click")
         Click(f, 300, 300)
         f.edges.Add("PLACE1->PLACE1", New pathMapper.Form1.edgeEntry With {.start = "PLACE1", .finish = "PLACE1", .name = "PLACE1->PLACE1"})
         Dim output As New StringWriter

@@ -14,14 +14,6 @@ Public Class RouteTests
         Return String.Join(" ", path)
     End Function
 
-    Private Sub Link(f As pathMapper.Form1, x1 As Integer, y1 As Integer, x2 As Integer, y2 As Integer)
-        Click(f, 0, 0, MouseButtons.Right)
-        Click(f, x1, y1)
-        Run(f, "Button1_Click")
-        Click(f, x2, y2)
-        Run(f, "Button1_Click")
-    End Sub
-
     <Fact>
     Public Sub SelectingTwoPointsDrawsTheShortestRoute()
         Dim f = MapReady()

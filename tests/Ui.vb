@@ -45,6 +45,17 @@ Module Ui
         Run(f, "pb_MouseClick", New MouseEventArgs(button, 1, x, y, 0))
     End Sub
 
+    ''' <summary>
+    ''' Links the point at (x1,y1) to the one at (x2,y2) in path mode, and goes back to point mode.
+    ''' </summary>
+    Sub Link(f As pathMapper.Form1, x1 As Integer, y1 As Integer, x2 As Integer, y2 As Integer)
+        Click(f, 0, 0, MouseButtons.Right)
+        Click(f, x1, y1)
+        Run(f, "Button1_Click")
+        Click(f, x2, y2)
+        Run(f, "Button1_Click")
+    End Sub
+
     Function Proj(f As pathMapper.Form1) As pathMapper.Form1.Project
         Return GetType(pathMapper.Form1).GetField("proj", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
     End Function

@@ -831,6 +831,7 @@ Public Class Form1
         tempEdges = edges.Clone
         For Each item As String In selectedItems
             points.Remove(item)
+            selectedPoint.Remove(item)
 
             For Each edge As DictionaryEntry In edges
                 Dim edgeEntry As New edgeEntry

@@ -91,6 +91,10 @@ Public Class MapTests
         Assert.Equal({"PLACE2"}, f.points.Keys.Cast(Of String))
         Assert.Empty(f.edges)
         Assert.Empty(f.lb2.Items)
+        ' The deleted point no longer counts as selected in path mode.
+        Run(f, "Button1_Click")
+        Click(f, 140, 150)
+        Assert.Empty(f.edges)
     End Sub
 
     <Fact>

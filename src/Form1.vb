@@ -422,8 +422,8 @@ Public Class Form1
     ''' Rebuilds both tables from the files written by saveBtn_Click.
     ''' </summary>
     Private Sub loadBtn_Click(sender As Object, e As EventArgs) Handles loadBtn.Click
-        ' Everything is cleared before the files are opened, so a missing file throws after the
-        ' map is already empty.
+        ' Both files must exist before anything is cleared, so a missing one leaves the map as it is.
+        If File.Exists(proj.img1DirPath & "\" & proj.name & "_points.xml") = False Or File.Exists(proj.img1DirPath & "\" & proj.name & "_edges.xml") = False Then MsgBox("Brak zapisanych punktów i ścieżek") : Exit Sub
         points.Clear()
         edges.Clear()
         lb1.Items.Clear()
@@ -456,8 +456,8 @@ Public Class Form1
                 End If
                 Dim v As Object = row("value")
                 ' Numeric text becomes Long for the Long coordinate properties. A name made only
-                ' of digits would also be converted and cannot be set on a String property.
-                If IsNumeric(row("value")) Then v = CType(v, Long)
+                ' of digits stays text.
+                If IsNumeric(row("value")) And pe.GetType.GetProperty(CType(row("parameter"), String)).PropertyType Is GetType(Long) Then v = CType(v, Long)
                 pe.GetType.GetProperty(CType(row("parameter"), String)).SetValue(pe, v, Nothing)
                 currentName = row("name")
             Next
@@ -489,7 +489,7 @@ Public Class Form1
                     pe = New edgeEntry
                 End If
                 Dim v As Object = row("value")
-                If IsNumeric(row("value")) Then v = CType(v, Long)
+                If IsNumeric(row("value")) And pe.GetType.GetProperty(CType(row("parameter"), String)).PropertyType Is GetType(Long) Then v = CType(v, Long)
                 pe.GetType.GetProperty(CType(row("parameter"), String)).SetValue(pe, v, Nothing)
                 currentName = row("name")
             Next

@@ -119,13 +119,22 @@ Public Class MapTests
     <Fact>
     Public Sub LoadRebuildsWhatWasSaved()
         Dim f = TwoLinkedPoints()
+        ' Nothing saved yet: a MsgBox, and the map stays.
+        Run(f, "loadBtn_Click")
+        Assert.Equal(1, MessageBoxes)
+        Assert.Equal(2, f.points.Count)
+        ' A name of digits only is read back as a name.
+        Dim form = pathMapper.My.MyProject.Forms.renamePointForm
+        form.renamePointtb1.Text = "PLACE2"
+        form.renamePointtb2.Text = "2"
+        Run(form, "okBtn_Click")
         Run(f, "saveBtn_Click")
         Click(f, 300, 300)
         Run(f, "loadBtn_Click")
-        Assert.Equal({"PLACE1", "PLACE2"}, Items(f.lb1))
-        Assert.Equal({"PLACE1", "PLACE2"}, Items(f.lb3))
-        Assert.Equal({"PLACE1->PLACE2"}, Items(f.lb2))
-        Dim pe As pathMapper.Form1.pointEntry = f.points("PLACE2")
+        Assert.Equal({"2", "PLACE1"}, Items(f.lb1))
+        Assert.Equal({"2", "PLACE1"}, Items(f.lb3))
+        Assert.Equal({"PLACE1->2"}, Items(f.lb2))
+        Dim pe As pathMapper.Form1.pointEntry = f.points("2")
         Assert.Equal({140L, 150L, 580L, 400L}, {pe.pbX, pe.pbY, pe.gameX, pe.gameZ})
     End Sub
 

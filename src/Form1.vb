@@ -266,6 +266,7 @@ Public Class Form1
                     Dim pe As New pointEntry With {.name = "PLACE" & c, .gameX = gameZY.X, .gameY = 0, .gameZ = gameZY.Y, .pbX = e.X, .pbY = e.Y}
                     points.Add(pe.name, pe)
                     lb1.Items.Add(pe.name)
+                    lb3.Items.Add(pe.name)
                     selectedPoint.Clear()
                 Else 'mamy tam punkt
                     If selectedPoint.Contains(pointEntry.name) = False Then 'dodajemy pod mouse only jesli nie jest selected
@@ -341,6 +342,8 @@ Public Class Form1
                 Dim finish As New pointEntry
                 start = points(selectedPath(pathStep))
                 finish = points(selectedPath(pathStep + 1))
+                ' A step to a point deleted or renamed since the export is not drawn.
+                If start Is Nothing Or finish Is Nothing Then Continue For
                 Dim edgePen As New Pen(Color.DarkRed)
                 edgePen.Width = 5
                 e.Graphics.DrawLine(edgePen, New Point(start.pbX, start.pbY), New Point(finish.pbX, finish.pbY))
@@ -857,7 +860,8 @@ Public Class Form1
             Next
 
             Dim dijk As New Graph()
-            ' Without an exported file, nothing is computed and the previous route stays.
+            ' Without an exported file, or with a point that is not in it, nothing is computed and
+            ' the previous route stays.
             If IO.File.Exists(proj.img1DirPath & "\" & proj.name & ".xml") Then
                 loadGraphPath(proj.name & ".xml")
                 currentGraphPath = proj.name & ".xml"
@@ -865,6 +869,7 @@ Public Class Form1
                 Exit Sub
             End If
             dijk = loadedGraphPaths(currentGraphPath)
+            If dijk.Verticies.ContainsKey(plistbox(0)) = False Or dijk.Verticies.ContainsKey(plistbox(1)) = False Then Exit Sub
             dijk.Calculate(dijk.Verticies(plistbox(0)))
             Debug.WriteLine("Path to go: " & dijk.GetPath(dijk.Verticies(plistbox(0)), dijk.Verticies(plistbox(1))))
             Dim paths() As Vertex = dijk.GetVerticies(dijk.Verticies(plistbox(0)), dijk.Verticies(plistbox(1)))

@@ -35,6 +35,7 @@ Public Class MapTests
         Dim pe As pathMapper.Form1.pointEntry = f.points("PLACE1")
         Assert.Equal({520L, 320L}, {pe.gameX, pe.gameZ})
         Assert.Equal({"PLACE1", "PLACE2"}, Items(f.lb1))
+        Assert.Equal({"PLACE1", "PLACE2"}, Items(f.lb3))
         Click(f, 112, 188)
         Assert.Equal({"PLACE1"}, f.selectedPoint)
         Click(f, 300, 300, MouseButtons.Right)

@@ -30,6 +30,13 @@ Public Class RouteTests
         Assert.Equal("PLACE1 PLACE2 PLACE3", Route(f, "PLACE1", "PLACE3"))
         Assert.Equal(Color.DarkRed.ToArgb, Painted(f).GetPixel(125, 105).ToArgb)
         Assert.Equal("", Route(f, "PLACE1", "PLACE5"))
+        ' A point placed after the export leaves the last route; one deleted since is not drawn.
+        Click(f, 300, 100)
+        Assert.Equal("", Route(f, "PLACE1", "PLACE6"))
+        f.lb1.SetSelected(f.lb1.Items.IndexOf("PLACE2"), True)
+        Run(f, "UsuńToolStripMenuItem_Click")
+        Assert.Equal("PLACE1 PLACE2 PLACE3", Route(f, "PLACE1", "PLACE3"))
+        Assert.NotEqual(Color.DarkRed.ToArgb, Painted(f).GetPixel(125, 105).ToArgb)
         Link(f, 100, 100, 200, 100)
         Run(f, "expBtn_Click")
         Assert.Equal("PLACE1 PLACE3", Route(f, "PLACE1", "PLACE3"))

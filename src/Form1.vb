@@ -603,7 +603,7 @@ Public Class Form1
 
     ''' <summary>
     ''' The file name must be name_GX_GY_GZ_PX_PY.ext, e.g. map_100_64_-200_512_384.bmp. The name
-    ''' therefore cannot contain "_". Non-numeric parts fail on conversion to Double.
+    ''' therefore cannot contain "_". A name with other parts or non-numeric ones gets a MsgBox.
     ''' </summary>
     Private Sub imgBtn1_Click(sender As Object, e As EventArgs) Handles imgBtn1.Click
         Dim result As Integer = OpenFileDialog1.ShowDialog
@@ -612,7 +612,7 @@ Public Class Form1
         Dim pathArr() As String = imgPath.Split("\"c, Path.DirectorySeparatorChar)
         Dim imgFile As String = pathArr(pathArr.Count - 1)
         Dim elements() As String = imgFile.Split("_")
-        If elements.Count <> 6 Then MsgBox("Niepopprawna nazwa pliku. Format: {nazwa}_{GX}_{GY}_{GZ}_{PX}_{PY}.bmp") : Exit Sub
+        If elements.Count <> 6 OrElse Not elements.Skip(1).Take(4).All(Function(el) IsNumeric(el)) OrElse Not IsNumeric(elements(5).Split(".")(0)) Then MsgBox("Niepopprawna nazwa pliku. Format: {nazwa}_{GX}_{GY}_{GZ}_{PX}_{PY}.bmp") : Exit Sub
         proj.name = elements(0)
         proj.img1File = imgFile
         proj.img1FilePath = imgPath
@@ -646,7 +646,7 @@ Public Class Form1
         Dim pathArr() As String = imgPath.Split("\"c, Path.DirectorySeparatorChar)
         Dim imgFile As String = pathArr(pathArr.Count - 1)
         Dim elements() As String = imgFile.Split("_")
-        If elements.Count <> 6 Then MsgBox("Niepopprawna nazwa pliku. Format: {nazwa}_{X}_{Y}_{Z}.bmp") : Exit Sub
+        If elements.Count <> 6 OrElse Not elements.Skip(1).Take(4).All(Function(el) IsNumeric(el)) OrElse Not IsNumeric(elements(5).Split(".")(0)) Then MsgBox("Niepopprawna nazwa pliku. Format: {nazwa}_{X}_{Y}_{Z}.bmp") : Exit Sub
         img2Path.Text = imgPath
         ' img2Path already shows the chosen file even when it is rejected here.
         If elements(0) <> proj.name Then MsgBox("Nazwa drugiego pliku {nazwa} powinna być taka sama jak pierwszego") : Exit Sub

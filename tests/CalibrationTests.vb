@@ -30,9 +30,11 @@ Public Class CalibrationTests
     Public Sub PickShotRefusesBadNames()
         Dim f = NewForm1()
         Dim dir As String = NewDir()
-        Pick(f, "imgBtn1_Click", Shot(dir, "map_900_64.bmp"))
-        Assert.Equal(1, MessageBoxes)
-        Assert.Null(Proj(f).name)
+        For Each badName As String In {"map_900_64.bmp", "Zrzut_ekranu_z_2026_12_16.bmp"}
+            Pick(f, "imgBtn1_Click", Shot(dir, badName))
+            Assert.Equal(1, MessageBoxes)
+            Assert.Null(Proj(f).name)
+        Next
         Pick(f, "imgBtn1_Click", Shot(dir, "map_900_64_-100_300_400.bmp"))
         Pick(f, "imgBtn2_Click", Shot(dir, "other_500_0_300_100_200.bmp"))
         Assert.Equal(1, MessageBoxes)

@@ -718,15 +718,20 @@ Public Class Form1
     End Sub
 
     Private Sub loadProjectBtn_Click(sender As Object, e As EventArgs) Handles loadProjectBtn.Click
-        ' The dialog is shared, so this filter stays active for later image selections.
+        ' The dialog is shared, so the filter is dropped again for later image selections.
         OpenFileDialog1.Filter = "Pliki projektu|*.proj"
         Dim result As Integer = OpenFileDialog1.ShowDialog
+        OpenFileDialog1.Filter = ""
         If result <> DialogResult.OK Then Exit Sub 'cancel
         Dim loadPath As String = OpenFileDialog1.FileName
         Dim reader As StreamReader = New StreamReader(loadPath)
         Dim dser As New Serialization.XmlSerializer(proj.GetType)
         ' The scale factors are not restored here. readyBtn_Click recomputes them.
-        proj = dser.Deserialize(reader)
+        Try
+            proj = dser.Deserialize(reader)
+        Catch ex As InvalidOperationException
+            MsgBox("Niepoprawny plik projektu")
+        End Try
         reader.Close()
 
         populateInfo()

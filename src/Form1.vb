@@ -347,6 +347,7 @@ Public Class Form1
                 Dim edgePen As New Pen(Color.DarkRed)
                 edgePen.Width = 5
                 e.Graphics.DrawLine(edgePen, New Point(start.pbX, start.pbY), New Point(finish.pbX, finish.pbY))
+                edgePen.Dispose()
             Next
         End If
 
@@ -368,9 +369,11 @@ Public Class Form1
             ' The path accumulates squares, but any earlier hit has already returned, so a hit
             ' here belongs to this point.
             If g.IsVisible(pbXY) Then
+                g.Dispose()
                 Return placeEntry
             End If
         Next
+        g.Dispose()
         Return Nothing
     End Function
 

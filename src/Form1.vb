@@ -113,7 +113,6 @@ Public Class Form1
                 range = Math.Max(n1, n2) - Math.Min(n1, n2)
             End If
         Else 'różne
-            Dim r As Integer = 1
             range = Math.Max(n1, n2) + Math.Abs(Math.Min(n1, n2))
         End If
         Return range
@@ -123,11 +122,8 @@ Public Class Form1
     ''' effect it also stores the result in gx and gz.
     ''' </summary>
     Public Function translateCoords(ByVal pbX As Long, ByVal pbY As Long) As Point
-        Dim trCoords As New Point
         ' Double calibration values are rounded to Integer when Points are built.
-        Dim img1PXY As New Point(proj.img1PX, proj.img1PY)
         Dim img2PXY As New Point(proj.img2PX, proj.img2PY)
-        Dim img1GXZ As New Point(proj.img1GX, proj.img1GZ)
         Dim img2GXZ As New Point(proj.img2GX, proj.img2GZ)
 
         'from TOPLEFT image 2 to BOTTOMRIGHT mouse
@@ -153,21 +149,17 @@ Public Class Form1
         gx = img2PXY.X * wspX + rx
         gz = img2PXY.Y * wspY + rz
 
-        trCoords = New Point(gx, gz)
-        Return trCoords
+        Return New Point(gx, gz)
     End Function
     ''' <summary>
     ''' Inverts translateCoords: pixel X = img2PX + (gX - img2GX) / gwspX, and, as image Y is
     ''' flipped to game Z, pixel Y = img2PY - (gZ - img2GZ) / gwspZ.
     ''' </summary>
     Public Function revTranslateCoords(ByVal gX As Long, ByVal gZ As Long) As Point
-        Dim img1PXY As New Point(proj.img1PX, proj.img1PY)
         Dim img2PXY As New Point(proj.img2PX, proj.img2PY)
-        Dim img1GXZ As New Point(proj.img1GX, proj.img1GZ)
         Dim img2GXZ As New Point(proj.img2GX, proj.img2GZ)
         Dim wspX As Double = img2GXZ.X / img2PXY.X
         Dim wspY As Double = img2GXZ.Y / img2PXY.Y
-        Dim pbXDir, pbYDir As Integer
         Dim rx As Double = gX - (img2PXY.X * wspX)
         Dim rz As Double = gZ - (img2PXY.Y * wspY)
         Dim arx As Double = rx / gwspX
@@ -184,9 +176,7 @@ Public Class Form1
     ''' status bar. Change both together.
     ''' </summary>
     Private Sub pb_MouseMove(sender As Object, e As MouseEventArgs) Handles pb.MouseMove
-        Dim img1PXY As New Point(proj.img1PX, proj.img1PY)
         Dim img2PXY As New Point(proj.img2PX, proj.img2PY)
-        Dim img1GXZ As New Point(proj.img1GX, proj.img1GZ)
         Dim img2GXZ As New Point(proj.img2GX, proj.img2GZ)
 
         'from TOPLEFT image 2 to BOTTOMRIGHT mouse
@@ -210,15 +200,13 @@ Public Class Form1
         Dim preText As String = ""
         ' Point names under the cursor are shown only in point mode.
         If mode = 0 Then
-            Dim pointEntry As New pointEntry
-            pointEntry = checkIfRect(mouseXY)
+            Dim pointEntry As pointEntry = checkIfRect(mouseXY)
             If pointEntry IsNot Nothing Then
                 preText = pointEntry.name & " | "
             Else
             End If
         End If
-        Dim DEBXY As New Point(e.X, e.Y)
-        TS1.Text = preText & Convert.ToString(DEBXY) & " | RX=" & rx.ToString & " RY=" & rz.ToString & " | GX=" & gx.ToString & " GZ=" & gz.ToString & " | WSPX=" & wspX.ToString & " WSPY=" & wspY.ToString & " | GWSPX=" & gwspX.ToString & " GWSPZ=" & gwspZ.ToString
+        TS1.Text = preText & mouseXY.ToString & " | RX=" & rx.ToString & " RY=" & rz.ToString & " | GX=" & gx.ToString & " GZ=" & gz.ToString & " | WSPX=" & wspX.ToString & " WSPY=" & wspY.ToString & " | GWSPX=" & gwspX.ToString & " GWSPZ=" & gwspZ.ToString
 
     End Sub
     Private Sub pb_LoadCompleted(sender As Object, e As AsyncCompletedEventArgs)
@@ -250,20 +238,18 @@ Public Class Form1
     ''' </summary>
     Private Sub pb_MouseClick(sender As Object, e As MouseEventArgs) Handles pb.MouseClick
         Dim mouseXY As New Point(e.X, e.Y)
-        Dim pointEntry As New pointEntry
-        pointEntry = checkIfRect(mouseXY)
+        Dim pointEntry As pointEntry = checkIfRect(mouseXY)
         If e.Button = MouseButtons.Left Then
             If mode = 0 Then 'mode points
                 If pointEntry Is Nothing Then 'mamy pusto
-                    Dim gameZY As New Point
-                    gameZY = translateCoords(mouseXY.X, mouseXY.Y)
+                    Dim gameXZ As Point = translateCoords(mouseXY.X, mouseXY.Y)
                     ' The name is the first free number from count+1 on, as a deleted point other
                     ' than the last leaves count+1 taken.
                     Dim c As Long = points.Count + 1
                     While points.ContainsKey("PLACE" & c)
                         c += 1
                     End While
-                    Dim pe As New pointEntry With {.name = "PLACE" & c, .gameX = gameZY.X, .gameY = 0, .gameZ = gameZY.Y, .pbX = e.X, .pbY = e.Y}
+                    Dim pe As New pointEntry With {.name = "PLACE" & c, .gameX = gameXZ.X, .gameY = 0, .gameZ = gameXZ.Y, .pbX = e.X, .pbY = e.Y}
                     points.Add(pe.name, pe)
                     lb1.Items.Add(pe.name)
                     lb3.Items.Add(pe.name)
@@ -304,8 +290,7 @@ Public Class Form1
         Dim hr As Long = rectWidth / 2
         Dim placeRect As New Rectangle
         For Each p As DictionaryEntry In points
-            Dim placeEntry As New pointEntry
-            placeEntry = p.Value
+            Dim placeEntry As pointEntry = p.Value
             placeRect = New Rectangle(placeEntry.pbX - hr, placeEntry.pbY - hr, rectWidth, rectWidth)
             If selectedPoint.Contains(placeEntry.name) Then
                 e.Graphics.FillRectangle(Brushes.Cyan, placeRect)
@@ -318,14 +303,11 @@ Public Class Form1
 
         'edges
         For Each edge As DictionaryEntry In edges
-            Dim edgeEntry As New edgeEntry
-            edgeEntry = edge.Value
-            Dim startXYZ As New pointEntry
-            Dim finishXYZ As New pointEntry
+            Dim edgeEntry As edgeEntry = edge.Value
             ' These lookups assume the invariant on edges. Deleting a point also removes its edges
             ' to keep it.
-            startXYZ = points.Item(edgeEntry.start)
-            finishXYZ = points.Item(edgeEntry.finish)
+            Dim startXYZ As pointEntry = points.Item(edgeEntry.start)
+            Dim finishXYZ As pointEntry = points.Item(edgeEntry.finish)
 
             If selectedEdge.Contains(edgeEntry.name) Then
                 e.Graphics.DrawLine(Pens.OrangeRed, New Point(startXYZ.pbX, startXYZ.pbY), New Point(finishXYZ.pbX, finishXYZ.pbY))
@@ -338,10 +320,8 @@ Public Class Form1
         ' route entries, nothing is drawn.
         If lb3.SelectedItems.Count = 2 Then
             For pathStep As Integer = 0 To selectedPath.Count - 2
-                Dim start As New pointEntry
-                Dim finish As New pointEntry
-                start = points(selectedPath(pathStep))
-                finish = points(selectedPath(pathStep + 1))
+                Dim start As pointEntry = points(selectedPath(pathStep))
+                Dim finish As pointEntry = points(selectedPath(pathStep + 1))
                 ' A step to a point deleted or renamed since the export is not drawn.
                 If start Is Nothing Or finish Is Nothing Then Continue For
                 Dim edgePen As New Pen(Color.DarkRed)
@@ -360,10 +340,8 @@ Public Class Form1
         Dim g As New Drawing2D.GraphicsPath
         Dim pbRect As New Rectangle
         Dim hr As Long = rectWidth / 2
-        Dim alreadySelected As Boolean = False
         For Each p As DictionaryEntry In points
-            Dim placeEntry As New pointEntry
-            placeEntry = p.Value
+            Dim placeEntry As pointEntry = p.Value
             pbRect = New Rectangle(placeEntry.pbX - hr, placeEntry.pbY - hr, rectWidth, rectWidth)
             g.AddRectangle(pbRect)
             ' The path accumulates squares, but any earlier hit has already returned, so a hit
@@ -382,15 +360,12 @@ Public Class Form1
     ''' writes both tables next to image 1.
     ''' </summary>
     Private Sub saveBtn_Click(sender As Object, e As EventArgs) Handles saveBtn.Click
-        Dim tempPoints As New Hashtable
         ' Keys are enumerated on a copy because assigning points(k) while enumerating points
         ' itself would invalidate the enumerator.
-        tempPoints = points.Clone
+        Dim tempPoints As Hashtable = points.Clone
         For Each k As Object In tempPoints.Keys
-            Dim pe As New pointEntry
-            pe = tempPoints(k)
-            Dim gameXZ As New Point
-            gameXZ = translateCoords(pe.pbX, pe.pbY)
+            Dim pe As pointEntry = tempPoints(k)
+            Dim gameXZ As Point = translateCoords(pe.pbX, pe.pbY)
             pe.gameX = gameXZ.X
             pe.gameZ = gameXZ.Y
             points(k) = pe
@@ -525,8 +500,7 @@ Public Class Form1
         'create verticies
         For Each p As DictionaryEntry In points
             writer.WriteStartElement("vertex")
-            Dim placeEntry As New pointEntry
-            placeEntry = p.Value
+            Dim placeEntry As pointEntry = p.Value
             Dim props() = placeEntry.GetType.GetProperties
             For Each prop In props
                 Dim val As String = CallByName(placeEntry, prop.Name, CallType.Get)
@@ -548,12 +522,9 @@ Public Class Form1
         'create edges
         For Each e As DictionaryEntry In edges
             writer.WriteStartElement("edge")
-            Dim startXYZ As New pointEntry
-            Dim finishXYZ As New pointEntry
-            Dim edgeEntry As New edgeEntry
-            edgeEntry = e.Value
-            startXYZ = points.Item(edgeEntry.start)
-            finishXYZ = points.Item(edgeEntry.finish)
+            Dim edgeEntry As edgeEntry = e.Value
+            Dim startXYZ As pointEntry = points.Item(edgeEntry.start)
+            Dim finishXYZ As pointEntry = points.Item(edgeEntry.finish)
             writer.WriteStartElement("firstKey")
             writer.WriteString(startXYZ.name)
             writer.WriteEndElement()
@@ -764,8 +735,7 @@ Public Class Form1
         Dim loops As New List(Of String)
         Dim noVertex As New List(Of String)
         For Each edgeKey As Object In edges.Keys
-            Dim edgeEntry As New edgeEntry
-            edgeEntry = edges(edgeKey)
+            Dim edgeEntry As edgeEntry = edges(edgeKey)
             If pathPoints.Contains(edgeEntry.start) = False Then pathPoints.Add(edgeEntry.start)
             If pathPoints.Contains(edgeEntry.finish) = False Then pathPoints.Add(edgeEntry.finish)
             If edgeEntry.start = edgeEntry.finish Then loops.Add(edgeEntry.name)
@@ -845,8 +815,7 @@ Public Class Form1
             selectedPoint.Remove(item)
 
             For Each edge As DictionaryEntry In edges
-                Dim edgeEntry As New edgeEntry
-                edgeEntry = edge.Value
+                Dim edgeEntry As edgeEntry = edge.Value
                 If edgeEntry.start = item Or edgeEntry.finish = item Then tempEdges.Remove(edge.Key)
             Next
         Next
@@ -867,7 +836,6 @@ Public Class Form1
                 plistbox.Add(si.ToString)
             Next
 
-            Dim dijk As New Graph()
             ' Without an exported file, or with a point that is not in it, nothing is computed and
             ' the previous route stays.
             If IO.File.Exists(proj.img1DirPath & "\" & proj.name & ".xml") Then
@@ -876,7 +844,7 @@ Public Class Form1
             Else
                 Exit Sub
             End If
-            dijk = loadedGraphPaths(currentGraphPath)
+            Dim dijk As Graph = loadedGraphPaths(currentGraphPath)
             If dijk.Verticies.ContainsKey(plistbox(0)) = False Or dijk.Verticies.ContainsKey(plistbox(1)) = False Then Exit Sub
             dijk.Calculate(dijk.Verticies(plistbox(0)))
             Debug.WriteLine("Path to go: " & dijk.GetPath(dijk.Verticies(plistbox(0)), dijk.Verticies(plistbox(1))))
@@ -895,7 +863,6 @@ Public Class Form1
             Dim g As New Graph
             g = g.Load(proj.img1DirPath & "\" & fileName)
             loadedGraphPaths.Add(fileName, g)
-            g = Nothing
         End If
     End Sub
 End Class

@@ -50,7 +50,7 @@ Public Class Form1
     ''' </summary>
     Public loadedGraphPaths As New Hashtable
     Public currentGraphPath As String
-    Public curSrciptPath As String = ""
+    Public curScriptPath As String = ""
     ''' <summary>
     ''' Calibration data parsed from the two screenshot file names: game coordinates (G*) and pixel
     ''' position (P*) of each shot.
@@ -380,7 +380,6 @@ Public Class Form1
     ''' existing file is overwritten.
     ''' </summary>
     Private Sub saveToXML(h As Hashtable, path As String, fileName As String)
-        'NEW WRITER TEST
         Using writer As StreamWriter = File.CreateText(path & "\" & fileName)
             Dim ds As New DataSet("HashToXML")
             Dim t As New DataTable("Item")
@@ -504,16 +503,16 @@ Public Class Form1
             Dim props() = placeEntry.GetType.GetProperties
             For Each prop In props
                 Dim val As String = CallByName(placeEntry, prop.Name, CallType.Get)
-                Dim xmlStructValue As String = prop.Name
-                Dim skipProp As Boolean = False
+                Dim elementName As String = prop.Name
+                Dim writeProp As Boolean = False
                 ' Only name, gameX, gameY and gameZ are written, renamed key, x, y and z. Pixel
                 ' positions are left out.
-                If xmlStructValue = "name" Then xmlStructValue = "key" : skipProp = True
-                If xmlStructValue = "gameX" Then xmlStructValue = "x" : skipProp = True
-                If xmlStructValue = "gameY" Then xmlStructValue = "y" : skipProp = True
-                If xmlStructValue = "gameZ" Then xmlStructValue = "z" : skipProp = True
-                If skipProp = False Then Continue For
-                writer.WriteStartElement(xmlStructValue)
+                If elementName = "name" Then elementName = "key" : writeProp = True
+                If elementName = "gameX" Then elementName = "x" : writeProp = True
+                If elementName = "gameY" Then elementName = "y" : writeProp = True
+                If elementName = "gameZ" Then elementName = "z" : writeProp = True
+                If writeProp = False Then Continue For
+                writer.WriteStartElement(elementName)
                 writer.WriteString(val)
                 writer.WriteEndElement()
             Next

@@ -585,7 +585,7 @@ Public Class Form1
         Dim pathArr() As String = imgPath.Split("\"c, Path.DirectorySeparatorChar)
         Dim imgFile As String = pathArr(pathArr.Count - 1)
         Dim elements() As String = imgFile.Split("_")
-        If elements.Count <> 6 OrElse Not elements.Skip(1).Take(4).All(Function(el) IsNumeric(el)) OrElse Not IsNumeric(elements(5).Split(".")(0)) Then MsgBox("Niepopprawna nazwa pliku. Format: {nazwa}_{GX}_{GY}_{GZ}_{PX}_{PY}.bmp") : Exit Sub
+        If isBadShotName(elements) Then MsgBox("Niepopprawna nazwa pliku. Format: {nazwa}_{GX}_{GY}_{GZ}_{PX}_{PY}.bmp") : Exit Sub
         proj.name = elements(0)
         proj.img1File = imgFile
         proj.img1FilePath = imgPath
@@ -599,6 +599,13 @@ Public Class Form1
 
         populateInfo()
     End Sub
+
+    ''' <summary>
+    ''' True unless the shot name split at "_" has six parts with numeric GX, GY, GZ, PX and PY.
+    ''' </summary>
+    Private Function isBadShotName(elements() As String) As Boolean
+        Return elements.Count <> 6 OrElse Not elements.Skip(1).Take(4).All(Function(el) IsNumeric(el)) OrElse Not IsNumeric(elements(5).Split(".")(0))
+    End Function
 
     Private Sub populateInfo()
         img1Path.Text = proj.img1FilePath
@@ -619,7 +626,7 @@ Public Class Form1
         Dim pathArr() As String = imgPath.Split("\"c, Path.DirectorySeparatorChar)
         Dim imgFile As String = pathArr(pathArr.Count - 1)
         Dim elements() As String = imgFile.Split("_")
-        If elements.Count <> 6 OrElse Not elements.Skip(1).Take(4).All(Function(el) IsNumeric(el)) OrElse Not IsNumeric(elements(5).Split(".")(0)) Then MsgBox("Niepopprawna nazwa pliku. Format: {nazwa}_{X}_{Y}_{Z}.bmp") : Exit Sub
+        If isBadShotName(elements) Then MsgBox("Niepopprawna nazwa pliku. Format: {nazwa}_{X}_{Y}_{Z}.bmp") : Exit Sub
         img2Path.Text = imgPath
         ' img2Path already shows the chosen file even when it is rejected here.
         If elements(0) <> proj.name Then MsgBox("Nazwa drugiego pliku {nazwa} powinna być taka sama jak pierwszego") : Exit Sub

@@ -437,8 +437,9 @@ Public Class Form1
                 Dim v As Object = row("value")
                 ' Numeric text becomes Long for the Long coordinate properties. A name made only
                 ' of digits stays text.
-                If IsNumeric(row("value")) And pe.GetType.GetProperty(CType(row("parameter"), String)).PropertyType Is GetType(Long) Then v = CType(v, Long)
-                pe.GetType.GetProperty(CType(row("parameter"), String)).SetValue(pe, v, Nothing)
+                Dim prop As Reflection.PropertyInfo = pe.GetType.GetProperty(CType(row("parameter"), String))
+                If IsNumeric(row("value")) And prop.PropertyType Is GetType(Long) Then v = CType(v, Long)
+                prop.SetValue(pe, v, Nothing)
                 currentName = row("name")
             Next
             ' Zero rows means nothing to store.
@@ -469,8 +470,9 @@ Public Class Form1
                     pe = New edgeEntry
                 End If
                 Dim v As Object = row("value")
-                If IsNumeric(row("value")) And pe.GetType.GetProperty(CType(row("parameter"), String)).PropertyType Is GetType(Long) Then v = CType(v, Long)
-                pe.GetType.GetProperty(CType(row("parameter"), String)).SetValue(pe, v, Nothing)
+                Dim prop As Reflection.PropertyInfo = pe.GetType.GetProperty(CType(row("parameter"), String))
+                If IsNumeric(row("value")) And prop.PropertyType Is GetType(Long) Then v = CType(v, Long)
+                prop.SetValue(pe, v, Nothing)
                 currentName = row("name")
             Next
             If t.Rows.Count > 0 Then
